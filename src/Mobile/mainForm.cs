@@ -123,9 +123,9 @@ namespace LyricsFinder
 
 		private string songBackBtnDirection = "search";
 
-		private string CACHE_SONGS_FILE = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase) + @"\cache.dat";
-		private string SETTINGS_FILE = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase) + @"\settings.dat";
-		private string LANGUAGES_FOLDER = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().GetName().CodeBase) + @"\languages\";
+		private string CACHE_SONGS_FILE = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) + @"\cache.dat";
+		private string SETTINGS_FILE = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) + @"\settings.dat";
+		private string LANGUAGES_FOLDER = Path.GetDirectoryName(System.Reflection.Assembly.GetExecutingAssembly().Location) + @"\languages\";
 
 		public class SongComparerByTitle : IComparer<Song>
 		{
@@ -1571,6 +1571,7 @@ namespace LyricsFinder
 		public void saveSongsToCache()
 		{
 			StreamWriter CFile = new StreamWriter(CACHE_SONGS_FILE);
+			CFile.NewLine = "\r\n";
 			CFile.Write("");
 
 			CFile.WriteLine("<?xml version=\"1.0\" encoding=\"UTF-8\"?>");
