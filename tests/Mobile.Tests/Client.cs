@@ -25,8 +25,9 @@ namespace LyricsFinder
 
 		public Client(string settings = "language=en\r\nresultsPerRequest=5\r\nregistered=0\r\n", string cache = "")
 		{
-			File.WriteAllText(Path.Combine(Folder, "settings.dat"), settings);
-			File.WriteAllText(Path.Combine(Folder, "cache.dat"), "<?xml version=\"1.0\" encoding=\"UTF-8\"?>\r\n<songs>\r\n\r\n" + cache + "</songs>\r\n");
+			// Null keeps the file as the last run left it, as a restart does.
+			if (settings != null) File.WriteAllText(Path.Combine(Folder, "settings.dat"), settings);
+			if (cache != null) File.WriteAllText(Path.Combine(Folder, "cache.dat"), "<?xml version=\"1.0\" encoding=\"UTF-8\"?>\r\n<songs>\r\n\r\n" + cache + "</songs>\r\n");
 			Server = new LyricsServer.Server(Path.Combine(Folder, "songs.txt"));
 			Server.Start(0);
 			WebRequest.DefaultWebProxy = new WebProxy("http://127.0.0.1:" + Server.Port);
@@ -74,6 +75,15 @@ namespace LyricsFinder
 		public T Get<T>(string name)
 		{
 			return (T)typeof(mainForm).GetField(name, BindingFlags.NonPublic | BindingFlags.Instance).GetValue(Form);
+		}
+
+		// Selects a list's item as a tap on it does.
+		public ListView Pick(string list, int index)
+		{
+			ListView view = Get<ListView>(list);
+			view.Items[index].Selected = true;
+			view.Items[index].Focused = true;
+			return view;
 		}
 
 		public void Click(string button)

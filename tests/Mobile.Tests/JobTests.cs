@@ -58,9 +58,7 @@ namespace LyricsFinder
 			using (Client client = new Client())
 			{
 				client.Search("copper", "Title");
-				ListView results = client.Get<ListView>("searchResultsLv");
-				results.Items[0].Selected = true;
-				results.Items[0].Focused = true;
+				ListView results = client.Pick("searchResultsLv", 0);
 				client.Click("searchResultsGetTextBtn");
 				client.WaitFor(() => client.Get<Panel>("songPanel").Visible);
 
@@ -69,14 +67,11 @@ namespace LyricsFinder
 				Assert.Equal(Color.ForestGreen, results.Items[0].BackColor);
 				Assert.Equal("Texts in cache: 1", client.Get<Label>("homeCachedTextsCountLbl").Text);
 			}
-			string cache = File.ReadAllText(Path.Combine(Client.Folder, "cache.dat"));
-			using (Client client = new Client(cache: cache.Substring(cache.IndexOf("\t<song>")).Replace("</songs>\r\n", "")))
+			using (Client client = new Client(null, null))
 			{
 				Assert.Equal("Texts in cache: 1", client.Get<Label>("homeCachedTextsCountLbl").Text);
 				client.Search("copper", "Title");
-				ListView results = client.Get<ListView>("searchResultsLv");
-				results.Items[0].Selected = true;
-				results.Items[0].Focused = true;
+				client.Pick("searchResultsLv", 0);
 				client.Click("searchResultsGetTextBtn");
 				Assert.True(client.Get<Panel>("songPanel").Visible);
 				Assert.Equal(2, client.Server.Requests.Count);
@@ -96,14 +91,12 @@ namespace LyricsFinder
 				Assert.Equal(new[] { "Glass Harbor [2]", "Marlow Finch [1]" }, new[] { artists.Items[0].Text, artists.Items[1].Text });
 				Assert.Equal("You have 3 songs by 2 artists. They can be read without the internet.", client.Get<Label>("cacheArtistsDescLbl").Text);
 
-				artists.Items[0].Selected = true;
-				artists.Items[0].Focused = true;
+				client.Pick("cacheArtistsLv", 0);
 				client.Click("cacheArtistsSongsBtn");
 				ListView songs = client.Get<ListView>("cacheSongsLv");
 				Assert.Equal(new[] { "Paper Lanterns", "Salt and Static" }, new[] { songs.Items[0].Text, songs.Items[1].Text });
 
-				songs.Items[1].Selected = true;
-				songs.Items[1].Focused = true;
+				client.Pick("cacheSongsLv", 1);
 				client.Click("cacheSongsGetTextBtn");
 				Assert.Equal("Salt text", client.Get<TextBox>("songTextTb").Text);
 				client.Click("songBackBtn");
@@ -117,8 +110,7 @@ namespace LyricsFinder
 				Assert.Equal(1, songs.Items.Count);
 
 				client.Click("cacheSongsBackBtn");
-				artists.Items[0].Selected = true;
-				artists.Items[0].Focused = true;
+				client.Pick("cacheArtistsLv", 0);
 				client.Click("cacheArtistsDeleteBtn");
 				Assert.Equal("Marlow Finch [1]", artists.Items[0].Text);
 				Assert.Equal(1, artists.Items.Count);
@@ -134,11 +126,9 @@ namespace LyricsFinder
 			using (Client client = new Client(cache: Client.CachedSong("Marlow Finch", "Quiet Orchard", "marlow-finch/quiet-orchard", "Orchard text")))
 			{
 				client.Click("homeCacheBtn");
-				client.Get<ListView>("cacheArtistsLv").Items[0].Focused = true;
-				client.Get<ListView>("cacheArtistsLv").Items[0].Selected = true;
+				client.Pick("cacheArtistsLv", 0);
 				client.Click("cacheArtistsSongsBtn");
-				client.Get<ListView>("cacheSongsLv").Items[0].Focused = true;
-				client.Get<ListView>("cacheSongsLv").Items[0].Selected = true;
+				client.Pick("cacheSongsLv", 0);
 				client.Click("cacheSongsGetTextBtn");
 				client.SaveAs = file;
 				client.Click("songExportBtn");

@@ -7,9 +7,9 @@ namespace LyricsFinder
 {
 	public class RuleTests
 	{
-		private const string Cached = "\t<song>\r\n\t\t<artist>Glass Harbor</artist>\r\n\t\t<title>Salt and Static</title>\r\n\t\t<url>glass-harbor/salt-and-static</url>\r\n\t\t<text>Salt\r\nStatic</text>\r\n\t</song>\r\n"
-			+ "\t<song>\r\n\t\t<artist>Glass Harbor</artist>\r\n\t\t<title>Paper Lanterns</title>\r\n\t\t<url>glass-harbor/paper-lanterns</url>\r\n\t\t<text>Lanterns</text>\r\n\t</song>\r\n"
-			+ "\t<song>\r\n\t\t<artist>Marlow Finch</artist>\r\n\t\t<title>Quiet Orchard</title>\r\n\t\t<url>marlow-finch/quiet-orchard</url>\r\n\t\t<text>Orchard</text>\r\n\t</song>\r\n";
+		private static readonly string Cached = Client.CachedSong("Glass Harbor", "Salt and Static", "glass-harbor/salt-and-static", "Salt\r\nStatic")
+			+ Client.CachedSong("Glass Harbor", "Paper Lanterns", "glass-harbor/paper-lanterns", "Lanterns")
+			+ Client.CachedSong("Marlow Finch", "Quiet Orchard", "marlow-finch/quiet-orchard", "Orchard");
 
 		[Fact]
 		public void CallbacksHandleErrorDeniedDemoAndEmptyAnswers()
