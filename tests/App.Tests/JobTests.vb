@@ -35,7 +35,7 @@ Public Class JobTests
         Dim objServer As LyricsServer.Server = StartSites()
         Dim strDir As String = NewFolder()
         Directory.SetCurrentDirectory(NewFolder())
-        Process.Start("sh", "'" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "evillyrics.sh") & "'").WaitForExit()
+        LayOutEvilLyrics()
         Dim strClock As String = MakeMp3(Path.Combine(strDir, "clock.mp3"), "Velvet Engine", "Don't Stop the Clockwork")
         Dim strRain As String = MakeMp3(Path.Combine(strDir, "rain.mp3"), "Velvet Engine", "Copper Rain")
 

@@ -43,6 +43,11 @@ Module Mp3Files
         Return strPath
     End Function
 
+    ' The stand-in EvilLyrics folder, laid out by its script in the current directory.
+    Public Sub LayOutEvilLyrics()
+        Process.Start("sh", "'" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "evillyrics.sh") & "'").WaitForExit()
+    End Sub
+
     Public Function CallPrivate(ByVal obj As Object, ByVal strName As String, ByVal ParamArray args As Object()) As Object
         Return obj.GetType().GetMethod(strName, BindingFlags.NonPublic Or BindingFlags.Instance).Invoke(obj, args)
     End Function

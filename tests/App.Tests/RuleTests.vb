@@ -84,7 +84,7 @@ Public Class RuleTests
         Directory.SetCurrentDirectory(NewFolder())
         Dim objClockwork As New UltraID3 With {.Artist = "Velvet Engine", .Title = "Don't Stop the Clockwork"}
         Assert.Equal("", New EvilLyrics().getLyric(objClockwork))
-        Process.Start("sh", "'" & Path.Combine(AppDomain.CurrentDomain.BaseDirectory, "evillyrics.sh") & "'").WaitForExit()
+        LayOutEvilLyrics()
         Assert.StartsWith("Brass and springs", New EvilLyrics().getLyric(objClockwork))
         Assert.Equal("", New EvilLyrics().getLyric(New UltraID3 With {.Artist = "Velvet Engine", .Title = "Copper Rain"}))
         Assert.Equal("", New EvilLyrics().getLyric(New UltraID3 With {.Artist = "Nobody", .Title = "Winter Kettle"}))
