@@ -10,9 +10,8 @@ Public Class EvilLyrics
         Dim strReturn As String = ""
         Dim letter As String = Nothing
 
-        If Directory.Exists("C:\Program Files\EvilLyrics") = True Then
-            ' The subfolder is the artist's first letter in upper case. An empty artist makes
-            ' Substring throw.
+        If Directory.Exists("C:\Program Files\EvilLyrics") = True And mp3ID.Artist <> "" Then
+            ' The subfolder is the artist's first letter in upper case.
             letter = mp3ID.Artist.Substring(0, 1).ToUpper
         Else
             strReturn = ""
