@@ -61,9 +61,8 @@ Public Class LyricsFind
             ElseIf strRead.Length > 1 Then
                 ' Lines of 7 characters or fewer are always dropped.
                 If strRead.Length > 7 Then
-                    ' Checked first, so a line holding both an opening and a closing script tag
-                    ' leaves the flag set.
-                    If strRead.IndexOf("<script") > -1 Then
+                    ' A line holding both an opening and a closing script tag clears the flag.
+                    If strRead.IndexOf("<script") > -1 And strRead.IndexOf("</script") = -1 Then
                         intScript = 1
                     ElseIf strRead.IndexOf("</script") > -1 Then
                         intScript = 0

@@ -40,8 +40,8 @@ Public Class TwoFamousLyrics
                 ' still reach the text filter below.
                 If strRead.Length > 7 Then
                     ' Only matches at the very start of a line. A tag further in does not change
-                    ' the flag.
-                    If strRead.Substring(0, 7) = "<script" Then
+                    ' the flag, nor does a script closed on the line it opens.
+                    If strRead.Substring(0, 7) = "<script" And strRead.IndexOf("</script") = -1 Then
                         intScript = 1
                     ElseIf strRead.Substring(0, 7) = "</scrip" Then
                         intScript = 0

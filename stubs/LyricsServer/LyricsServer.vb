@@ -127,11 +127,12 @@ Namespace LyricsServer
         End Function
 
         ' Each site's own markup: its line-break tag, markup lines that start with "<", and a script
-        ' block on the sites whose reader skips one.
+        ' block and a script on one line on the sites whose reader skips them.
         Private Shared Function Page(ByVal strSite As String, ByVal objSong As Song) As String
             Dim objPage As New StringBuilder("<html>" & vbCrLf & "<head><title>" & objSong.Artist & " - " & objSong.Title & "</title>" & vbCrLf)
             If strSite = "2famouslyrics" Or strSite = "lyricsfind" Then
                 objPage.Append("<script type=""text/javascript"">" & vbCrLf & "var adSlot = 'top banner';" & vbCrLf & "</script>" & vbCrLf)
+                objPage.Append("<script type=""text/javascript"" src=""/ads.js""></script>" & vbCrLf)
             End If
             objPage.Append("</head>" & vbCrLf & "<body>" & vbCrLf)
             If strSite = "mp3lyrics" Then objPage.Append("<br><b>" & objSong.Title & "</b><br>" & vbCrLf)

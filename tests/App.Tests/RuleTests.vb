@@ -37,7 +37,7 @@ Public Class RuleTests
 
     <Fact>
     Public Sub TwoFamousLyricsSkipsScriptBlocksAndIndentedLines()
-        Dim strPage As String = "<script type=""text/javascript"">" & vbCrLf & "var ad = 1;" & vbCrLf & "</script>" & vbCrLf &
+        Dim strPage As String = "<script type=""text/javascript"">" & vbCrLf & "var ad = 1;" & vbCrLf & "</script>" & vbCrLf & "<script src=""ad.js""></script>" & vbCrLf &
             "One<br />" & vbCrLf & " indented line" & vbCrLf & "Two<br />" & vbCrLf & "ab" & vbCrLf & "<div><script>" & vbCrLf & "Three<br />"
         Assert.Equal("One" & vbCrLf & "Two" & vbCrLf & "abThree" & vbCrLf, New TwoFamousLyrics().processString(strPage))
     End Sub
