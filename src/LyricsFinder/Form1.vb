@@ -67,7 +67,13 @@ Public Class Form1
    Private Sub ProcessDirectory(ByVal targetDirectory As String, ByVal intEvil As Integer)
       ' Files in a folder are handled before its subfolders, so the lists show each folder's own
       ' files ahead of deeper ones.
-      Dim fileEntries As String() = IO.Directory.GetFiles(targetDirectory)
+      Dim fileEntries As String()
+      Try
+         fileEntries = IO.Directory.GetFiles(targetDirectory)
+      Catch ex As UnauthorizedAccessException
+         ' A folder the user may not read is skipped.
+         Exit Sub
+      End Try
 
       ' Process the list of files found in the directory. 
       Dim fileName As String

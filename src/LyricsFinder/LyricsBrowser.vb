@@ -21,8 +21,7 @@ Public Class LyricsBrowser
 
         Else
             nNode = New TreeNode(startPath)
-            ' The node is filled before it is added. If a folder cannot be read, the exception
-            ' ends the whole walk and nothing is added.
+            ' The node is filled before it is added.
             ProcessDirectory(startPath, nNode)
             treeMp3.Nodes.Add(nNode)
             ' Sorts every level alphabetically, so files and subfolders end up interleaved even
@@ -36,7 +35,13 @@ Public Class LyricsBrowser
 
         Dim nSubNode As TreeNode
 
-        Dim fileEntries As String() = Directory.GetFiles(targetDirectory)
+        Dim fileEntries As String()
+        Try
+            fileEntries = Directory.GetFiles(targetDirectory)
+        Catch ex As UnauthorizedAccessException
+            ' A folder the user may not read is left empty.
+            Exit Sub
+        End Try
 
         Dim fileName As String
         For Each fileName In fileEntries
@@ -96,8 +101,8 @@ Public Class LyricsBrowser
                 Dim id3Tag As New UltraID3
                 id3Tag.Read(strMP3)
 
-                ' Only the ID3v2.3 tag is searched. If it has no frames, the box keeps the
-                ' previous file's text.
+                ' Only the ID3v2.3 tag is searched. A tag with no frames shows "No Lyrics".
+                txtLyrics.Text = "No Lyrics"
                 For Each nFrame As ID3Frame In id3Tag.ID3v23Tag.Frames
 
                     ' The lyrics frame is found by its description text.
