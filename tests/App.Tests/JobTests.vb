@@ -38,13 +38,14 @@ Public Class JobTests
         LayOutEvilLyrics()
         Dim strClock As String = MakeMp3(Path.Combine(strDir, "clock.mp3"), "Velvet Engine", "Don't Stop the Clockwork")
         Dim strRain As String = MakeMp3(Path.Combine(strDir, "rain.mp3"), "Velvet Engine", "Copper Rain")
+        Dim strNoArtist As String = MakeMp3(Path.Combine(strDir, "sub", "static.mp3"), "", "Salt and Static")
 
         Dim objForm As New Form1
         CallPrivate(objForm, "ProcessDirectory", strDir, 1)
         objServer.Stop()
 
         Assert.Equal("Brass and springs beneath the floor" & vbCrLf & "Don't stop the clockwork anymore" & vbCrLf, ReadLyrics(strClock))
-        Assert.Equal(strRain & vbCrLf, objForm.txtLyricsNotFound.Text)
+        Assert.Equal(strRain & vbCrLf & strNoArtist & vbCrLf, objForm.txtLyricsNotFound.Text)
         Assert.Empty(objServer.Requests)
     End Sub
 
@@ -53,6 +54,7 @@ Public Class JobTests
         Dim strDir As String = NewFolder()
         Dim strWith As String = MakeMp3(Path.Combine(strDir, "with.mp3"), "Glass Harbor", "Paper Lanterns", "", "Lantern words")
         Dim strWithout As String = MakeMp3(Path.Combine(strDir, "sub", "WITHOUT.MP3"), "Glass Harbor", "Salt and Static")
+        MakeMp3(Path.Combine(strDir, "sub", "deeper", "no-frames.mp3"), "", "")
         File.WriteAllText(Path.Combine(strDir, "cover.jpg"), "")
 
         Dim objBrowser As New LyricsBrowser
@@ -67,6 +69,9 @@ Public Class JobTests
         objBrowser.treeMp3.SelectedNode = objRoot.Nodes(0)
         Assert.Equal("Lantern words", objBrowser.txtLyrics.Text)
         objBrowser.treeMp3.SelectedNode = objSub.Nodes(0)
+        Assert.Equal("No Lyrics", objBrowser.txtLyrics.Text)
+        objBrowser.treeMp3.SelectedNode = objRoot.Nodes(0)
+        objBrowser.treeMp3.SelectedNode = objSub.Nodes(1).Nodes(0)
         Assert.Equal("No Lyrics", objBrowser.txtLyrics.Text)
         objBrowser.Close()
     End Sub
