@@ -7,10 +7,11 @@ Public Class Preferences
 
         Dim nDirectory As New FolderBrowserDialog
 
-        ' Cancelling leaves SelectedPath empty, which clears the box.
-        nDirectory.ShowDialog()
-
-        txtStart.Text = nDirectory.SelectedPath
+        ' Cancelling keeps the box as it was.
+        If nDirectory.ShowDialog() <> Windows.Forms.DialogResult.Cancel Then
+            txtStart.Text = nDirectory.SelectedPath
+        End If
+        nDirectory.Dispose()
 
     End Sub
 
