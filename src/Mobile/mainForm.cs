@@ -1481,9 +1481,12 @@ namespace LyricsFinder
 				sg.url = searchResultsLv.FocusedItem.SubItems[3].Text;
 				sg.text = xml;
 
-				cacheSongs.Add(sg);
-				saveSongsToCache();
-				loadSongsFromCache();
+				if (getSongTextFromCache(sg.url) == "")
+				{
+					cacheSongs.Add(sg);
+					saveSongsToCache();
+					loadSongsFromCache();
+				}
 
 				searchResultsLv.FocusedItem.BackColor = Color.ForestGreen;
 			}
@@ -1707,6 +1710,7 @@ namespace LyricsFinder
 			{
 				MessageBox.Show(e.Message, "Error");
 				Application.Exit();
+				return;
 			}
 
 			if (settings["language"] == "ru") settingsLangDl.SelectedIndex = 1; else settingsLangDl.SelectedIndex = 0;
@@ -1984,7 +1988,7 @@ namespace LyricsFinder
 			int fontH = 18;
 			if (Screen.PrimaryScreen.WorkingArea.Width > 240) fontH = 36;
 
-			int maxLines = (int)Math.Ceiling((double)(songTextTb.Height / fontH));
+			int maxLines = (int)Math.Ceiling((double)songTextTb.Height / fontH);
 
 			if (e.Y > songTextTb.Height / 2)
 			{

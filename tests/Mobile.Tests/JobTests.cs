@@ -75,6 +75,7 @@ namespace LyricsFinder
 				client.Click("searchResultsGetTextBtn");
 				Assert.True(client.Get<Panel>("songPanel").Visible);
 				Assert.Equal(2, client.Server.Requests.Count);
+				Assert.Equal("Texts in cache: 1", client.Get<Label>("homeCachedTextsCountLbl").Text);
 			}
 		}
 
