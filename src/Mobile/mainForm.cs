@@ -359,7 +359,7 @@ namespace LyricsFinder
             // menuSearchNew
             // 
             this.menuSearchNew.Text = "Новый";
-            this.menuSearchNew.Click += new System.EventHandler(this.menuItem3_Click);
+            this.menuSearchNew.Click += new System.EventHandler(this.menuSearchNew_Click);
             // 
             // menuCacheSongs
             // 
@@ -437,7 +437,7 @@ namespace LyricsFinder
             this.homeCacheBtn.Size = new System.Drawing.Size(70, 29);
             this.homeCacheBtn.TabIndex = 7;
             this.homeCacheBtn.Text = "Кэш";
-            this.homeCacheBtn.Click += new System.EventHandler(this.button2_Click);
+            this.homeCacheBtn.Click += new System.EventHandler(this.homeCacheBtn_Click);
             // 
             // homeCachedTextsCountLbl
             // 
@@ -806,7 +806,7 @@ namespace LyricsFinder
             this.cacheSongsBackBtn.Size = new System.Drawing.Size(65, 29);
             this.cacheSongsBackBtn.TabIndex = 6;
             this.cacheSongsBackBtn.Text = "Назад";
-            this.cacheSongsBackBtn.Click += new System.EventHandler(this.cacheSongsSearchBtn_Click);
+            this.cacheSongsBackBtn.Click += new System.EventHandler(this.cacheSongsBackBtn_Click);
             // 
             // cacheSongsDeleteBtn
             // 
@@ -1050,7 +1050,7 @@ namespace LyricsFinder
             this.settingsSaveBtn.Size = new System.Drawing.Size(90, 29);
             this.settingsSaveBtn.TabIndex = 8;
             this.settingsSaveBtn.Text = "Сохранить";
-            this.settingsSaveBtn.Click += new System.EventHandler(this.button3_Click);
+            this.settingsSaveBtn.Click += new System.EventHandler(this.settingsSaveBtn_Click);
             // 
             // settingsResultPerRequestUd
             // 
@@ -1168,7 +1168,7 @@ namespace LyricsFinder
             this.cacheArtistsBackBtn.Size = new System.Drawing.Size(65, 29);
             this.cacheArtistsBackBtn.TabIndex = 6;
             this.cacheArtistsBackBtn.Text = "Назад";
-            this.cacheArtistsBackBtn.Click += new System.EventHandler(this.cacheArtistsSearchBtn_Click);
+            this.cacheArtistsBackBtn.Click += new System.EventHandler(this.cacheArtistsBackBtn_Click);
             // 
             // cacheArtistsDescLbl
             // 
@@ -2002,7 +2002,7 @@ namespace LyricsFinder
 			tPb.Refresh();
 		}
 
-		private void menuItem3_Click(object sender, System.EventArgs e)
+		private void menuSearchNew_Click(object sender, System.EventArgs e)
 		{
 			hideAllPanels();
 
@@ -2093,7 +2093,7 @@ namespace LyricsFinder
 			searchRequest();
 		}
 
-		private void cacheSongsSearchBtn_Click(object sender, System.EventArgs e)
+		private void cacheSongsBackBtn_Click(object sender, System.EventArgs e)
 		{
 			hideAllPanels();
 
@@ -2146,7 +2146,7 @@ namespace LyricsFinder
 			searchPanel.Visible = true;
 		}
 
-		private void button2_Click(object sender, System.EventArgs e)
+		private void homeCacheBtn_Click(object sender, System.EventArgs e)
 		{
 			showCacheArtistsPanel();
 		}
@@ -2175,7 +2175,7 @@ namespace LyricsFinder
 			settingsPanel.Visible = true;
 		}
 
-		private void button3_Click(object sender, EventArgs e)
+		private void settingsSaveBtn_Click(object sender, EventArgs e)
 		{
 			if (settingsLangDl.SelectedIndex == 1) settings["language"] = "ru"; else settings["language"] = "en";
 			settings["resultsPerRequest"] = settingsResultPerRequestUd.Value.ToString();
@@ -2210,7 +2210,7 @@ namespace LyricsFinder
 			}
 		}
 
-		private void cacheArtistsSearchBtn_Click(object sender, EventArgs e)
+		private void cacheArtistsBackBtn_Click(object sender, EventArgs e)
 		{
 			hideAllPanels();
 
