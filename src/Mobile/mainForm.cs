@@ -1966,7 +1966,7 @@ namespace LyricsFinder
 			}
 			//---
 			int active_height = this.ClientSize.Height;
-			if (Screen.PrimaryScreen.WorkingArea.Height > 640) active_height = (int)(active_height - (double)(cacheArtistsLv.Left * 2.8)); else active_height -= (cacheArtistsLv.Left);
+			if (Screen.PrimaryScreen.WorkingArea.Height > 640) active_height = (int)(active_height - cacheArtistsLv.Left * 2.8); else active_height -= (cacheArtistsLv.Left);
 
 			cacheArtistsLv.Height = active_height - cacheArtistsBtnsPanel.Height - cacheArtistsLv.Top;
 			cacheSongsLv.Height = active_height - cacheSongsBtnsPanel.Height - cacheSongsLv.Top;
